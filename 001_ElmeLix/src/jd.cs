@@ -1,0 +1,1 @@
+using System;using System.IO;using System.Windows.Forms;public sealed class DefaultStoreHolder{private IniFile iniFile=new IniFile();public DefaultStoreHolder(string fileName){iniFile=new IniFile(fileName);}public DefaultStoreHolder(){iniFile=new IniFile(Application.StartupPath+StringLookup.jc(101544743)+Application.ProductName+StringLookup.jc(101544767));}}

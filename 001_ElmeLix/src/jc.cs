@@ -1,1 +1,1 @@
-using System;using System.IO;using System.Xml;using System.Xml.Serialization;public sealed class PageDataSerializer{private XmlSerializer serializer;private string filePath;public PageDataSerializer(Type type,string file){serializer=new XmlSerializer(type);filePath=file;}}
+using System;using System.IO;using System.Xml;using System.Xml.Serialization;public sealed partial class PageDataSerializer{private XmlSerializer serializer;private string filePath;public PageDataSerializer(Type type,string file){serializer=new XmlSerializer(type);filePath=file;}}

@@ -1,0 +1,20 @@
+/// <summary>
+/// The C# names of the state in ElmeLix.SharedState, and the store of the pages.
+/// </summary>
+public static class AppState
+{
+    /// <summary>
+    /// Set by MainForm; SetupForm gives it the data file beside the program when it is still null.
+    /// </summary>
+    public static PageDataSerializer jl;
+
+    public static AppDataPageList jk
+    {
+        get { return SharedState.appContacts; }
+    }
+
+    public static int jh
+    {
+        get { return SharedState.ActiveContact; }
+    }
+}

@@ -1,0 +1,11 @@
+/// <summary>
+/// Stand-in for the program's hidden strings: the text behind each id is not part of this source,
+/// so every id gives its own decimal text.
+/// </summary>
+internal static class StringLookup
+{
+    internal static string jc(int id)
+    {
+        return id.ToString();
+    }
+}

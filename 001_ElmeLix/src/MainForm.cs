@@ -48,6 +48,9 @@ public sealed partial class MainForm
         toolStrip.Items.Add(toolStripButton1);
         toolStrip.Name = "toolStrip";
 
+        // The number box's item takes the free width; its text box is sized to the item.
+        toolStrip.LayoutCompleted += (sender, e) => inputTextBox.TextBox.Bounds = inputTextBox.Bounds;
+
         // Blank placeholders for the page and status buttons' images.
         imageList.ImageSize = new Size(16, 16);
         for (int i = 0; i < 3; i++)

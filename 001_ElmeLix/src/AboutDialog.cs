@@ -38,6 +38,7 @@ public sealed partial class AboutDialog
         richTextBox.Location = new Point(56, 86);
         richTextBox.Name = "richTextBox";
         richTextBox.ReadOnly = true;
+        richTextBox.TabStop = false;
         richTextBox.Size = new Size(300, 80);
         okButton.DialogResult = DialogResult.OK;
         okButton.Location = new Point(266, 8);

@@ -52,6 +52,7 @@ public sealed partial class PaddedTextBox : TextBox
         // The native rectangle is computed from the current ClientSize, so it must be rebuilt
         // after every size change.
         ApplyPadding(padding);
+        base.OnResize(e);
     }
 
     protected void OnPaddingChanged(EventArgs e)

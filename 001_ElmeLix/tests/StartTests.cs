@@ -65,7 +65,7 @@ public class StartTests
     }
 
     [Fact]
-    public void PaddingIsKeptByTheEditControlAcrossResizes()
+    public void PaddingIsKeptByTheEditControlAcrossResizesWhichStillRaiseResize()
     {
         using (var form = new Form { ClientSize = new Size(200, 100) })
         {
@@ -73,9 +73,12 @@ public class StartTests
             form.Controls.Add(box);
             form.Show();
             box.SetPadding(new Padding(3, 4, 5, 6));
+            var resized = 0;
+            box.Resize += (sender, e) => resized++;
             form.ClientSize = new Size(300, 150);
             var read = typeof(PaddedTextBox).GetMethod("ReadNativePadding", BindingFlags.NonPublic | BindingFlags.Instance);
             Assert.Equal(new Padding(3, 4, 5, 6), read.Invoke(box, null));
+            Assert.Equal(1, resized);
         }
     }
 }

@@ -6,14 +6,14 @@ public static class AppState
     /// <summary>
     /// Set by MainForm; SetupForm gives it the data file beside the program when it is still null.
     /// </summary>
-    public static PageDataSerializer jl;
+    public static PageDataSerializer PageSerializer;
 
-    public static AppDataPageList jk
+    public static AppDataPageList Contacts
     {
         get { return SharedState.appContacts; }
     }
 
-    public static int jh
+    public static int ActiveContact
     {
         get { return SharedState.ActiveContact; }
     }

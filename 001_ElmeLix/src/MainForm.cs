@@ -138,13 +138,13 @@ public sealed partial class MainForm
     {
         SharedState.appSerialPort = SharedState.appConfig.Load();
         settings = SharedState.appSerialPort;
-        if (AppState.jl == null)
+        if (AppState.PageSerializer == null)
         {
-            AppState.jl = new PageDataSerializer(typeof(ElmeLix.AppDataPage[]), dataPath);
+            AppState.PageSerializer = new PageDataSerializer(typeof(ElmeLix.AppDataPage[]), dataPath);
         }
 
         SharedState.appContacts.Clear();
-        var pages = AppState.jl.Load() as AppDataPage[];
+        var pages = AppState.PageSerializer.Load() as AppDataPage[];
         if (pages != null)
         {
             SharedState.appContacts.AddRange(pages);
@@ -226,7 +226,7 @@ public sealed partial class MainForm
     {
         currentIndex = index;
         SharedState.ActiveContact = index;
-        AppState.jl.Save(SharedState.appContacts.ToArray());
+        AppState.PageSerializer.Save(SharedState.appContacts.ToArray());
         UpdateView();
     }
 
@@ -261,14 +261,14 @@ public sealed partial class MainForm
     private void PageButton2_Click(object sender, EventArgs e)
     {
         StoreGrid();
-        if (flag)
+        if (askBeforeDelete)
         {
             using (var dialog = new MessageDialog("Delete the page \"" + SharedState.appContacts[currentIndex].Name + "\"?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, true))
             {
                 var answer = dialog.ShowDialog(this);
                 if (dialog.IsOptionChecked())
                 {
-                    flag = false;
+                    askBeforeDelete = false;
                 }
 
                 if (answer != DialogResult.Yes)
@@ -400,7 +400,7 @@ public sealed partial class MainForm
     private void MainForm_FormClosing(object sender, FormClosingEventArgs e)
     {
         StoreGrid();
-        AppState.jl.Save(SharedState.appContacts.ToArray());
+        AppState.PageSerializer.Save(SharedState.appContacts.ToArray());
         var windowStateManager = new WindowStateManager();
         windowStateManager.SaveWindowPosition(this);
         windowStateManager.SaveWindowSize(this);

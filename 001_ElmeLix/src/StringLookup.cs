@@ -4,7 +4,7 @@
 /// </summary>
 internal static class StringLookup
 {
-    internal static string jc(int id)
+    internal static string GetString(int id)
     {
         return id.ToString();
     }

@@ -54,7 +54,7 @@ internal static class Ui
     /// </summary>
     public static MainForm Start(string pagesFile)
     {
-        AppState.jl = new PageDataSerializer(typeof(AppDataPage[]), pagesFile);
+        AppState.PageSerializer = new PageDataSerializer(typeof(AppDataPage[]), pagesFile);
         var form = new MainForm();
         form.Show();
         Application.DoEvents();

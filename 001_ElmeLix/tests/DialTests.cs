@@ -75,7 +75,7 @@ public class DialTests
             {
                 ((ComboBox)dialog.Controls.Find("cbxPort", true)[0]).SelectedItem = Modem.Port;
                 ((RadioButton)dialog.Controls.Find("radioDialModePulse", true)[0]).Checked = true;
-                ((Button)dialog.Controls.Find("btnCancel", true)[0]).PerformClick();
+                ((Button)dialog.Controls.Find("btnOK", true)[0]).PerformClick();
             });
             Ui.Get<ToolStripButton>(form, "statusButton").PerformClick();
             const string shown = "Port " + Modem.Port + "  515331804 bps  Pulse";

@@ -110,7 +110,7 @@ public class PageTests
         {
             dialog.Controls.Find("txtName", true)[0].Text = "Family";
             ((RadioButton)dialog.Controls.Find("rbLvl2", true)[0]).Checked = true;
-            ((Button)dialog.Controls.Find("btnCancel", true)[0]).PerformClick();
+            ((Button)dialog.Controls.Find("btnOK", true)[0]).PerformClick();
         });
         Ui.Get<ToolStripButton>(form, "pageButton3").PerformClick();
         Assert.Equal("Family", Ui.Get<ToolStripComboBox>(form, "pageComboBox").Items[0]);

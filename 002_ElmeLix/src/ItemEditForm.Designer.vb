@@ -13,8 +13,8 @@ Partial Class ItemEditForm
     '必需 Windows 窗体设计器
     Private components As System.ComponentModel.IContainer = Nothing
 
-    Private btnCancel As System.Windows.Forms.Button
     Private btnOK As System.Windows.Forms.Button
+    Private btnCancel As System.Windows.Forms.Button
     Private txtName As System.Windows.Forms.TextBox
     Private lblName As System.Windows.Forms.Label
     Private tblSetting As System.Windows.Forms.TableLayoutPanel
@@ -26,8 +26,8 @@ Partial Class ItemEditForm
     '可以使用 Windows 窗体设计器修改过程。
     '不要使用代码编辑器修改它。
     Private Sub InitializeComponent()
-        Me.btnCancel = New System.Windows.Forms.Button
         Me.btnOK = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
         Me.txtName = New System.Windows.Forms.TextBox
         Me.lblName = New System.Windows.Forms.Label
         Me.lblTelLev2 = New System.Windows.Forms.Label
@@ -37,23 +37,23 @@ Partial Class ItemEditForm
         Me.tblSetting.SuspendLayout()
         Me.SuspendLayout()
         '
-        'btnCancel
-        '
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.btnCancel.Location = New System.Drawing.Point(176, 75)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(90, 25)
-        Me.btnCancel.TabIndex = 1
-        Me.btnCancel.Text = "OK"
-        '
         'btnOK
         '
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnOK.Location = New System.Drawing.Point(272, 75)
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.Location = New System.Drawing.Point(176, 75)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(90, 25)
-        Me.btnOK.TabIndex = 2
-        Me.btnOK.Text = "Cancel"
+        Me.btnOK.TabIndex = 1
+        Me.btnOK.Text = "OK"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Location = New System.Drawing.Point(272, 75)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(90, 25)
+        Me.btnCancel.TabIndex = 2
+        Me.btnCancel.Text = "Cancel"
         '
         'txtName
         '
@@ -133,13 +133,13 @@ Partial Class ItemEditForm
         '
         'ItemEditForm
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnOK
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(374, 112)
         Me.ControlBox = False
         Me.Controls.Add(Me.tblSetting)
-        Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnOK)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

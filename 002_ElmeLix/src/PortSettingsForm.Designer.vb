@@ -13,63 +13,63 @@ Partial Class PortSettingsForm
     '必需 Windows 窗体设计器
     Private components As System.ComponentModel.IContainer = Nothing
 
-    Private btnCancel As System.Windows.Forms.Button
     Private btnOK As System.Windows.Forms.Button
+    Private btnCancel As System.Windows.Forms.Button
     Private tblSetting As System.Windows.Forms.TableLayoutPanel
     Private lblPortNo As System.Windows.Forms.Label
     Private cbxPort As System.Windows.Forms.ComboBox
-    Private lblModemTpye As System.Windows.Forms.Label
-    Private lblBaudRate As System.Windows.Forms.Label
-    Private tblModemTpye As System.Windows.Forms.TableLayoutPanel
+    Private lblModemType As System.Windows.Forms.Label
+    Private lblDialMode As System.Windows.Forms.Label
+    Private tblModemType As System.Windows.Forms.TableLayoutPanel
     Private WithEvents radioModem2 As System.Windows.Forms.RadioButton
     Private radioModem1 As System.Windows.Forms.RadioButton
     Private tblDialMode As System.Windows.Forms.TableLayoutPanel
     Private radioDialModePulse As System.Windows.Forms.RadioButton
     Private radioDialModeTone As System.Windows.Forms.RadioButton
     Private cbxBaud As System.Windows.Forms.ComboBox
-    Private lblDialMode As System.Windows.Forms.Label
+    Private lblBaudRate As System.Windows.Forms.Label
 
     '注意: 以下代码过程是 Windows 窗体设计器所必需的
     '可以使用 Windows 窗体设计器修改过程。
     '不要使用代码编辑器修改它。
     Private Sub InitializeComponent()
-        Me.btnCancel = New System.Windows.Forms.Button
         Me.btnOK = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
         Me.tblSetting = New System.Windows.Forms.TableLayoutPanel
         Me.tblDialMode = New System.Windows.Forms.TableLayoutPanel
         Me.radioDialModePulse = New System.Windows.Forms.RadioButton
         Me.radioDialModeTone = New System.Windows.Forms.RadioButton
         Me.lblPortNo = New System.Windows.Forms.Label
         Me.cbxPort = New System.Windows.Forms.ComboBox
-        Me.lblModemTpye = New System.Windows.Forms.Label
-        Me.lblBaudRate = New System.Windows.Forms.Label
-        Me.tblModemTpye = New System.Windows.Forms.TableLayoutPanel
+        Me.lblModemType = New System.Windows.Forms.Label
+        Me.lblDialMode = New System.Windows.Forms.Label
+        Me.tblModemType = New System.Windows.Forms.TableLayoutPanel
         Me.radioModem2 = New System.Windows.Forms.RadioButton
         Me.radioModem1 = New System.Windows.Forms.RadioButton
-        Me.lblDialMode = New System.Windows.Forms.Label
+        Me.lblBaudRate = New System.Windows.Forms.Label
         Me.cbxBaud = New System.Windows.Forms.ComboBox
         Me.tblSetting.SuspendLayout()
         Me.tblDialMode.SuspendLayout()
-        Me.tblModemTpye.SuspendLayout()
+        Me.tblModemType.SuspendLayout()
         Me.SuspendLayout()
-        '
-        'btnCancel
-        '
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.btnCancel.Location = New System.Drawing.Point(146, 145)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(90, 25)
-        Me.btnCancel.TabIndex = 1
-        Me.btnCancel.Text = "OK"
         '
         'btnOK
         '
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnOK.Location = New System.Drawing.Point(242, 145)
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.Location = New System.Drawing.Point(146, 145)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(90, 25)
-        Me.btnOK.TabIndex = 2
-        Me.btnOK.Text = "Cancel"
+        Me.btnOK.TabIndex = 1
+        Me.btnOK.Text = "OK"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Location = New System.Drawing.Point(242, 145)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(90, 25)
+        Me.btnCancel.TabIndex = 2
+        Me.btnCancel.Text = "Cancel"
         '
         'tblSetting
         '
@@ -79,13 +79,13 @@ Partial Class PortSettingsForm
         Me.tblSetting.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
         Me.tblSetting.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
         Me.tblSetting.Controls.Add(Me.cbxBaud, 1, 1)
-        Me.tblSetting.Controls.Add(Me.lblDialMode, 0, 1)
+        Me.tblSetting.Controls.Add(Me.lblBaudRate, 0, 1)
         Me.tblSetting.Controls.Add(Me.tblDialMode, 1, 3)
         Me.tblSetting.Controls.Add(Me.lblPortNo, 0, 0)
         Me.tblSetting.Controls.Add(Me.cbxPort, 1, 0)
-        Me.tblSetting.Controls.Add(Me.lblModemTpye, 0, 2)
-        Me.tblSetting.Controls.Add(Me.lblBaudRate, 0, 3)
-        Me.tblSetting.Controls.Add(Me.tblModemTpye, 1, 2)
+        Me.tblSetting.Controls.Add(Me.lblModemType, 0, 2)
+        Me.tblSetting.Controls.Add(Me.lblDialMode, 0, 3)
+        Me.tblSetting.Controls.Add(Me.tblModemType, 1, 2)
         Me.tblSetting.Location = New System.Drawing.Point(12, 12)
         Me.tblSetting.Name = "tblSetting"
         Me.tblSetting.RowCount = 4
@@ -162,44 +162,44 @@ Partial Class PortSettingsForm
         Me.cbxPort.Size = New System.Drawing.Size(100, 20)
         Me.cbxPort.TabIndex = 1
         '
-        'lblModemTpye
+        'lblModemType
         '
-        Me.lblModemTpye.AutoSize = True
-        Me.lblModemTpye.Dock = System.Windows.Forms.DockStyle.Left
-        Me.lblModemTpye.Location = New System.Drawing.Point(3, 60)
-        Me.lblModemTpye.Name = "lblModemTpye"
-        Me.lblModemTpye.Size = New System.Drawing.Size(74, 30)
-        Me.lblModemTpye.TabIndex = 4
-        Me.lblModemTpye.Text = "Modem Type"
-        Me.lblModemTpye.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblModemType.AutoSize = True
+        Me.lblModemType.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lblModemType.Location = New System.Drawing.Point(3, 60)
+        Me.lblModemType.Name = "lblModemType"
+        Me.lblModemType.Size = New System.Drawing.Size(74, 30)
+        Me.lblModemType.TabIndex = 4
+        Me.lblModemType.Text = "Modem Type"
+        Me.lblModemType.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'lblBaudRate
+        'lblDialMode
         '
-        Me.lblBaudRate.AutoSize = True
-        Me.lblBaudRate.Dock = System.Windows.Forms.DockStyle.Left
-        Me.lblBaudRate.Location = New System.Drawing.Point(3, 90)
-        Me.lblBaudRate.Name = "lblBaudRate"
-        Me.lblBaudRate.Size = New System.Drawing.Size(59, 32)
-        Me.lblBaudRate.TabIndex = 6
-        Me.lblBaudRate.Text = "Dial Mode"
-        Me.lblBaudRate.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblDialMode.AutoSize = True
+        Me.lblDialMode.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lblDialMode.Location = New System.Drawing.Point(3, 90)
+        Me.lblDialMode.Name = "lblDialMode"
+        Me.lblDialMode.Size = New System.Drawing.Size(59, 32)
+        Me.lblDialMode.TabIndex = 6
+        Me.lblDialMode.Text = "Dial Mode"
+        Me.lblDialMode.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'tblModemTpye
+        'tblModemType
         '
-        Me.tblModemTpye.AutoSize = True
-        Me.tblModemTpye.ColumnCount = 2
-        Me.tblModemTpye.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.tblModemTpye.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.tblModemTpye.Controls.Add(Me.radioModem2, 1, 0)
-        Me.tblModemTpye.Controls.Add(Me.radioModem1, 0, 0)
-        Me.tblModemTpye.Dock = System.Windows.Forms.DockStyle.Left
-        Me.tblModemTpye.Location = New System.Drawing.Point(80, 63)
-        Me.tblModemTpye.Margin = New System.Windows.Forms.Padding(0, 3, 3, 3)
-        Me.tblModemTpye.Name = "tblModemTpye"
-        Me.tblModemTpye.RowCount = 1
-        Me.tblModemTpye.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tblModemTpye.Size = New System.Drawing.Size(196, 24)
-        Me.tblModemTpye.TabIndex = 5
+        Me.tblModemType.AutoSize = True
+        Me.tblModemType.ColumnCount = 2
+        Me.tblModemType.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblModemType.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblModemType.Controls.Add(Me.radioModem2, 1, 0)
+        Me.tblModemType.Controls.Add(Me.radioModem1, 0, 0)
+        Me.tblModemType.Dock = System.Windows.Forms.DockStyle.Left
+        Me.tblModemType.Location = New System.Drawing.Point(80, 63)
+        Me.tblModemType.Margin = New System.Windows.Forms.Padding(0, 3, 3, 3)
+        Me.tblModemType.Name = "tblModemType"
+        Me.tblModemType.RowCount = 1
+        Me.tblModemType.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tblModemType.Size = New System.Drawing.Size(196, 24)
+        Me.tblModemType.TabIndex = 5
         '
         'radioModem2
         '
@@ -227,16 +227,16 @@ Partial Class PortSettingsForm
         Me.radioModem1.Text = "Standard"
         Me.radioModem1.UseVisualStyleBackColor = True
         '
-        'lblDialMode
+        'lblBaudRate
         '
-        Me.lblDialMode.AutoSize = True
-        Me.lblDialMode.Dock = System.Windows.Forms.DockStyle.Left
-        Me.lblDialMode.Location = New System.Drawing.Point(3, 30)
-        Me.lblDialMode.Name = "lblDialMode"
-        Me.lblDialMode.Size = New System.Drawing.Size(59, 30)
-        Me.lblDialMode.TabIndex = 2
-        Me.lblDialMode.Text = "Baud Rate"
-        Me.lblDialMode.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblBaudRate.AutoSize = True
+        Me.lblBaudRate.Dock = System.Windows.Forms.DockStyle.Left
+        Me.lblBaudRate.Location = New System.Drawing.Point(3, 30)
+        Me.lblBaudRate.Name = "lblBaudRate"
+        Me.lblBaudRate.Size = New System.Drawing.Size(59, 30)
+        Me.lblBaudRate.TabIndex = 2
+        Me.lblBaudRate.Text = "Baud Rate"
+        Me.lblBaudRate.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'cbxBaud
         '
@@ -251,14 +251,14 @@ Partial Class PortSettingsForm
         '
         'PortSettingsForm
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnOK
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
-        Me.CancelButton = Me.btnOK
+        Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(344, 182)
         Me.ControlBox = False
         Me.Controls.Add(Me.tblSetting)
-        Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnOK)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -270,8 +270,8 @@ Partial Class PortSettingsForm
         Me.tblSetting.PerformLayout()
         Me.tblDialMode.ResumeLayout(False)
         Me.tblDialMode.PerformLayout()
-        Me.tblModemTpye.ResumeLayout(False)
-        Me.tblModemTpye.PerformLayout()
+        Me.tblModemType.ResumeLayout(False)
+        Me.tblModemType.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub

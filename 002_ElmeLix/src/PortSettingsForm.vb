@@ -96,7 +96,7 @@ Public NotInheritable Class PortSettingsForm
     ''' Non-standard modems allow tone dialing only; the event also fires on uncheck, which
     ''' re-enables pulse.
     ''' </summary>
-    Private Sub radioModem21_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioModem2.CheckedChanged
+    Private Sub radioModem2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioModem2.CheckedChanged
         If radioModem2.Checked Then
             radioDialModeTone.Checked = True
             radioDialModePulse.Enabled = False

@@ -27,7 +27,7 @@ Public Class DialogTests
             dialog.Show()
             Find(Of TextBox)(dialog, "txtName").Text = "Work"
             Find(Of RadioButton)(dialog, "rbLvl2").Checked = True
-            Find(Of Button)(dialog, "btnCancel").PerformClick()
+            Find(Of Button)(dialog, "btnOK").PerformClick()
             dialog.Close()
             Assert.Equal("Work", SharedState.appContacts(0).Name)
             Assert.True(SharedState.appContacts(0).IsReadOnly)
@@ -80,7 +80,7 @@ Public Class DialogTests
             dialog.Show()
             Find(Of ComboBox)(dialog, "cbxBaud").SelectedIndex = 3
             rate = Find(Of ComboBox)(dialog, "cbxBaud").Text
-            Find(Of Button)(dialog, "btnCancel").PerformClick()
+            Find(Of Button)(dialog, "btnOK").PerformClick()
             dialog.Close()
             Assert.True(dialog.IsSettingsChanged())
         End Using

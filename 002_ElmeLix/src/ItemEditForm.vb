@@ -31,8 +31,7 @@ Public NotInheritable Class ItemEditForm
             SharedState.appContacts(SharedState.ActiveContact).Name = txtName.Text
             SharedState.appContacts(SharedState.ActiveContact).IsReadOnly = Not rbLvl1.Checked
 
-            Dim newHash As Integer = SharedState.appContacts.GetHashCode()
-            If newHash <> oldHash Then
+            If SharedState.appContacts.GetHashCode() <> oldHash Then
                 isChanged = True
             End If
         End If

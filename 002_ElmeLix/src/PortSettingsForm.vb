@@ -23,8 +23,7 @@ Public NotInheritable Class PortSettingsForm
         ' Blank first entry is the fallback when the stored port is no longer present; accepting
         ' then saves an empty port name.
         cbxPort.Items.Add(String.Empty)
-        Dim portNames() As String = IO.Ports.SerialPort.GetPortNames()
-        For Each s As String In portNames
+        For Each s As String In IO.Ports.SerialPort.GetPortNames()
             cbxPort.Items.Add(s)
         Next s
         cbxPort.SelectedIndex = 0
@@ -85,8 +84,7 @@ Public NotInheritable Class PortSettingsForm
             SharedState.appSerialPort.IsToneMode = radioDialModeTone.Checked
             SharedState.appConfig.Save(SharedState.appSerialPort)
 
-            Dim newHash As Integer = SharedState.appSerialPort.GetHashCode()
-            If newHash <> oldHash Then
+            If SharedState.appSerialPort.GetHashCode() <> oldHash Then
                 isChanged = True
             End If
         End If

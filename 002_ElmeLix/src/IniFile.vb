@@ -63,10 +63,10 @@ Public NotInheritable Class IniFile
     Public Function ReadValue(ByVal str_Section As String, ByVal str_Key As String, ByVal str_DefVal As String) As String
         ' The API writes at most 255 characters plus a terminator into this buffer, so longer
         ' values come back cut short. The returned length is not checked.
-        Dim rit As StringBuilder = New StringBuilder(256)
+        Dim result As StringBuilder = New StringBuilder(256)
         ' Ansi marshalling passes text through the system code page.
-        IniFile.GetPrivateProfileString(str_Section, str_Key, str_DefVal, rit, 256, Me.mIniFilePath)
-        Return rit.ToString()
+        IniFile.GetPrivateProfileString(str_Section, str_Key, str_DefVal, result, 256, Me.mIniFilePath)
+        Return result.ToString()
     End Function
 
     Public Sub WriteValue(ByVal str_Section As String, ByVal str_Key As String, ByVal pch_String As String)

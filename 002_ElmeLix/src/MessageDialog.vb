@@ -126,7 +126,7 @@ Public NotInheritable Class MessageDialog
     ''' The beep plays on Load, before the form appears. The owner's icon is only copied when the
     ''' dialog is shown with an owner.
     ''' </summary>
-    Private Sub frmMessageBox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub MessageDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If Me.Owner IsNot Nothing Then
             Me.Icon = Me.Owner.Icon
